@@ -73,6 +73,7 @@ Partial Public Class AccountStatementRequest
         HdAC = ClientAuthenticationClient.GetHdAccountsAndMenus(SessionHelper.User.UserId, CInt(Session("ParentLoginId")))
         uxAccoutstatementGrid.DataSource = HdAC.Tables("Account")
         uxAccoutstatementGrid.DataBind()
+        If uxAccoutstatementGrid.Rows.Count = 0 Then Exit Sub
         Dim ChkBox = DirectCast(uxAccoutstatementGrid.Rows(0).Cells(0).FindControl("uxselectrdo"), RadioButton)
         ChkBox.Checked = True
     End Sub
@@ -107,11 +108,13 @@ Partial Public Class AccountStatementRequest
                         MessageBox.Show(ApplicationHelper.GetMessage("AccountStatement", "Hd_AcStatementFd"), MessageBox.eMessageType.Error)
                         PageHelper.ResetControls(eControlState.Disable, uxAcSubmit)
                     Case 2
+                        PageHelper.ResetControls(eControlState.Enable, uxAcSubmit)
                     Case 3
                         PageHelper.ResetControls(eControlState.Enable, uxAcSubmit)
                     Case 4
                         PageHelper.ResetControls(eControlState.Enable, uxAcSubmit)
                     Case 5
+                        PageHelper.ResetControls(eControlState.Enable, uxAcSubmit)
                     Case 6
                         PageHelper.ResetControls(eControlState.Enable, uxAcSubmit)
                     Case 7
@@ -155,6 +158,7 @@ Partial Public Class AccountStatementRequest
             Dim message As New MailMessage(EmailTo.ToString(), EmailFrom.ToString(), EmailSubject.ToString(), EmailBody.ToString())
             message.Priority = MailPriority.High
             message.IsBodyHtml = True
+            message.Attachments.Add(New Attachment(attchedFilePath))
 
             Dim smtp = New SmtpClient(ds.Tables(0).Rows(0).Item("SmtpClient").ToString())
             smtp.UseDefaultCredentials = True

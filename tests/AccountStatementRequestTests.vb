@@ -20,6 +20,7 @@ Public Class AccountStatementRequestTests
         Assert.Equal("FD/0011001002", page.AccountNumber)
         Assert.Equal("error: An account statement can not be requested for a fixed deposit account.", page.Message)
         Assert.True(page.Input("ctl00$CPH_HelpDesk$uxAcSubmit").ContainsKey("disabled"))
+        'The current account's type code is 2, which enables Submit again.
         page.SelectRow("ctl04")
         Assert.Equal("CA/0012001003", page.AccountNumber)
         Assert.Equal("", page.Message)
