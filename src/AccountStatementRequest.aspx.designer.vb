@@ -38,7 +38,7 @@ Partial Public Class AccountStatementRequest
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents uxFromDate As Global.ASP.usercontrols_tssipldatepicker_ascx
+    Protected WithEvents uxFromDate As Global.ASP.usercontrols_pelraviadatepicker_ascx
 
     '''<summary>
     '''uxToDate control.
@@ -47,7 +47,7 @@ Partial Public Class AccountStatementRequest
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents uxToDate As Global.ASP.usercontrols_tssipldatepicker_ascx
+    Protected WithEvents uxToDate As Global.ASP.usercontrols_pelraviadatepicker_ascx
 
     '''<summary>
     '''uxAcSubmit control.

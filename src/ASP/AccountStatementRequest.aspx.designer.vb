@@ -281,8 +281,8 @@ Namespace ASP
         End Function
 
         <DebuggerNonUserCode()>
-        Private Function BuildFromDatePicker() As usercontrols_tssipldatepicker_ascx
-            Dim picker As New usercontrols_tssipldatepicker_ascx()
+        Private Function BuildFromDatePicker() As usercontrols_pelraviadatepicker_ascx
+            Dim picker As New usercontrols_pelraviadatepicker_ascx()
             uxFromDate = picker
             CType(picker, UserControl).InitializeAsUserControl(Me.Page)
             CType(picker, Control).ID = "uxFromDate"
@@ -290,8 +290,8 @@ Namespace ASP
         End Function
 
         <DebuggerNonUserCode()>
-        Private Function BuildToDatePicker() As usercontrols_tssipldatepicker_ascx
-            Dim picker As New usercontrols_tssipldatepicker_ascx()
+        Private Function BuildToDatePicker() As usercontrols_pelraviadatepicker_ascx
+            Dim picker As New usercontrols_pelraviadatepicker_ascx()
             uxToDate = picker
             CType(picker, UserControl).InitializeAsUserControl(Me.Page)
             CType(picker, Control).ID = "uxToDate"
@@ -327,7 +327,7 @@ Namespace ASP
             Dim summary As ValidationSummary = BuildValidationSummary()
             Dim grid As GridView
             Dim label As Label
-            Dim fromPicker, toPicker As usercontrols_tssipldatepicker_ascx
+            Dim fromPicker, toPicker As usercontrols_pelraviadatepicker_ascx
             Dim submitButton, cancelButton As Button
             Dim parser As IParserAccessor = target
             parser.AddParsedSubObject(summary)

@@ -1,6 +1,6 @@
 Namespace ASP
     <System.Runtime.CompilerServices.CompilerGlobalScope()>
-    Public Class usercontrols_tssipldatepicker_ascx
+    Public Class usercontrols_pelraviadatepicker_ascx
         Inherits Global.Pelravia.UserControls.PelraviaDatePicker
 
         <DebuggerNonUserCode()>
@@ -19,7 +19,7 @@ Namespace ASP
         End Function
 
         <DebuggerNonUserCode()>
-        Private Sub BuildControlTree(ByVal control As usercontrols_tssipldatepicker_ascx)
+        Private Sub BuildControlTree(ByVal control As usercontrols_pelraviadatepicker_ascx)
             Dim parser As IParserAccessor = control
             parser.AddParsedSubObject(BuildDateTextBox())
         End Sub
