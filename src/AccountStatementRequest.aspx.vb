@@ -37,11 +37,11 @@ Partial Public Class AccountStatementRequest
                     OrgElementid = Convert.ToInt64(Convert.ToInt32(uxAccoutstatementGrid.DataKeys(I).Item("OrgElementId")))
                 End If
             Next
-            Dim objUserManagementClient As Global.MelleLio.WsHelpDesk.Proxy.RequestClient
-            objUserManagementClient = New Global.MelleLio.WsHelpDesk.Proxy.RequestClient
+            Dim objRequestClient As Global.MelleLio.WsHelpDesk.Proxy.RequestClient
+            objRequestClient = New Global.MelleLio.WsHelpDesk.Proxy.RequestClient
 
-            resultSaveAkRequest = objUserManagementClient.SaveAccountSatementRequest(SessionHelper.User.UserId, OrgElementid, CInt(ViewState("AccountId")), uxToDate.Text, uxFromDate.Text)
-            objUserManagementClient.Close()
+            resultSaveAkRequest = objRequestClient.SaveAccountSatementRequest(SessionHelper.User.UserId, OrgElementid, CInt(ViewState("AccountId")), uxToDate.Text, uxFromDate.Text)
+            objRequestClient.Close()
             If resultSaveAkRequest > 0 Then
                 MessageBox.Show(String.Format("Account Statement submitted successfully and your Request ID is [ {0} ]", resultSaveAkRequest.ToString), MessageBox.eMessageType.Information)
 
@@ -74,8 +74,8 @@ Partial Public Class AccountStatementRequest
         uxAccoutstatementGrid.DataSource = HdAC.Tables("Account")
         uxAccoutstatementGrid.DataBind()
         If uxAccoutstatementGrid.Rows.Count = 0 Then Exit Sub
-        Dim ChkBox = DirectCast(uxAccoutstatementGrid.Rows(0).Cells(0).FindControl("uxselectrdo"), RadioButton)
-        ChkBox.Checked = True
+        Dim uxselectrdo = DirectCast(uxAccoutstatementGrid.Rows(0).Cells(0).FindControl("uxselectrdo"), RadioButton)
+        uxselectrdo.Checked = True
     End Sub
     Private Sub LoadDetails()
         MessageBox.DisplayNone()
@@ -85,25 +85,25 @@ Partial Public Class AccountStatementRequest
         Dim rowIndex As Integer
         For rowIndex = 0 To uxAccoutstatementGrid.Rows.Count - 1
             Dim uxselectrdo = DirectCast(uxAccoutstatementGrid.Rows(rowIndex).Cells(0).FindControl("uxselectrdo"), RadioButton)
-            Dim hidgridoriginId = DirectCast(uxAccoutstatementGrid.Rows(rowIndex).Cells(0).FindControl("hidgridaccountId"), HiddenField)
+            Dim hidgridaccountId = DirectCast(uxAccoutstatementGrid.Rows(rowIndex).Cells(0).FindControl("hidgridaccountId"), HiddenField)
             Dim OrgElementid As Int32
             If uxselectrdo.Checked Then
                 ViewState("AccountId") = TryCast(uxAccoutstatementGrid.Rows(rowIndex).Cells(0).FindControl("hidgridaccountId"), HiddenField).Value
                 OrgElementid = Convert.ToInt64(Convert.ToInt32(uxAccoutstatementGrid.DataKeys(rowIndex).Item("OrgElementId")))
                 objClientGetAccountDetailsClient = New Global.MelleLio.WsHelpDesk.Proxy.ClientClient
-                objDetailstDataSet = objClientGetAccountDetailsClient.GetAccountDetails(OrgElementid, hidgridoriginId.Value)
+                objDetailstDataSet = objClientGetAccountDetailsClient.GetAccountDetails(OrgElementid, hidgridaccountId.Value)
                 objClientGetAccountDetailsClient.Close()
                 Dim Acc As New DataSet
                 Acc = DirectCast(Session("HelpDesk_AccountList"), DataSet)
                 For Each dr As DataRow In Acc.Tables("account").Rows
-                    If CInt(dr("accountid")) = CInt(hidgridoriginId.Value) Then
+                    If CInt(dr("accountid")) = CInt(hidgridaccountId.Value) Then
                         uxAccountNumberForDisplay.Text = CStr(dr("AccountNumberWithHead"))
                         Exit For
                     End If
                 Next
-                Dim index As Integer
-                index = Convert.ToInt32(objDetailstDataSet.Tables(0).Rows(0)("AccountTypeCode").ToString)
-                Select Case index
+                Dim accountTypeCode As Integer
+                accountTypeCode = Convert.ToInt32(objDetailstDataSet.Tables(0).Rows(0)("AccountTypeCode").ToString)
+                Select Case accountTypeCode
                     Case 1
                         MessageBox.Show(ApplicationHelper.GetMessage("AccountStatement", "Hd_AcStatementFd"), MessageBox.eMessageType.Error)
                         PageHelper.ResetControls(eControlState.Disable, uxAcSubmit)
@@ -132,20 +132,20 @@ Partial Public Class AccountStatementRequest
         MessageBox.DisplayNone()
     End Sub
     Private Sub SendMail(ByVal Email As String, ByVal attchedFilePath As String)
-        Dim EmailFrom As String = Nothing
-        Dim bodyStr As New StringBuilder
+        Dim EmailTo As String = Nothing
+        Dim queryStr As New StringBuilder
         Dim ds As New DataSet
         Try
-            bodyStr.Append("SELECT TOP 1 * FROM hd_emailconfig  ")
+            queryStr.Append("SELECT TOP 1 * FROM hd_emailconfig  ")
 
-            ds = AdDataAccessComponent.Select(bodyStr.ToString(), "BankHoConnectionString")
+            ds = AdDataAccessComponent.Select(queryStr.ToString(), "BankHoConnectionString")
 
             If IsDBNull(ds.Tables(0).Rows(0).Item("EmailId")) OrElse (String.IsNullOrEmpty(ds.Tables(0).Rows(0).Item("EmailId"))) Then
                 MessageBox.Show("Help Desk Email-ID is not Configured.")
                 Exit Sub
             End If
-            EmailFrom = Email
-            Dim EmailTo As String = ds.Tables(0).Rows(0).Item("EmailId").ToString()
+            EmailTo = Email
+            Dim EmailFrom As String = ds.Tables(0).Rows(0).Item("EmailId").ToString()
             Dim EmailSubject As String
             EmailSubject = "Bank Account Statement Details"
             Dim EmailBody As New StringBuilder
@@ -155,7 +155,7 @@ Partial Public Class AccountStatementRequest
             EmailBody.Append("<br>In an endeavour to make banking more convenient for you, we have enclosed a copy of your bank account statement in a PDF format.<br>")
             EmailBody.Append("<br>We hope that this e-mail statement will help you keep better track of your account(s) and investments.<br>")
 
-            Dim message As New MailMessage(EmailTo.ToString(), EmailFrom.ToString(), EmailSubject.ToString(), EmailBody.ToString())
+            Dim message As New MailMessage(EmailFrom.ToString(), EmailTo.ToString(), EmailSubject.ToString(), EmailBody.ToString())
             message.Priority = MailPriority.High
             message.IsBodyHtml = True
             message.Attachments.Add(New Attachment(attchedFilePath))
