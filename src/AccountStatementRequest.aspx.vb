@@ -34,7 +34,7 @@ Partial Public Class AccountStatementRequest
             For I = 0 To uxAccoutstatementGrid.Rows.Count - 1
                 Dim uxselectrdo = DirectCast(uxAccoutstatementGrid.Rows(I).Cells(0).FindControl("uxselectrdo"), RadioButton)
                 If uxselectrdo.Checked Then
-                    OrgElementid = Convert.ToInt64(Convert.ToInt32(uxAccoutstatementGrid.DataKeys(I).Item("OrgElementId")))
+                    OrgElementid = Convert.ToInt32(uxAccoutstatementGrid.DataKeys(I).Item("OrgElementId"))
                 End If
             Next
             Dim objRequestClient As Global.MelleLio.WsHelpDesk.Proxy.RequestClient
@@ -58,7 +58,6 @@ Partial Public Class AccountStatementRequest
         Try
 
             If IsPostBack = False Then
-                Dim hdAC As New DataSet
                 BindAccountGrid()
             End If
             LoadDetails()
@@ -81,15 +80,14 @@ Partial Public Class AccountStatementRequest
         MessageBox.DisplayNone()
         Dim objClientGetAccountDetailsClient As Global.MelleLio.WsHelpDesk.Proxy.ClientClient
         Dim objDetailstDataSet As New Global.System.Data.DataSet
-        Dim myDs As New DataSet()
         Dim rowIndex As Integer
         For rowIndex = 0 To uxAccoutstatementGrid.Rows.Count - 1
             Dim uxselectrdo = DirectCast(uxAccoutstatementGrid.Rows(rowIndex).Cells(0).FindControl("uxselectrdo"), RadioButton)
             Dim hidgridaccountId = DirectCast(uxAccoutstatementGrid.Rows(rowIndex).Cells(0).FindControl("hidgridaccountId"), HiddenField)
             Dim OrgElementid As Int32
             If uxselectrdo.Checked Then
-                ViewState("AccountId") = TryCast(uxAccoutstatementGrid.Rows(rowIndex).Cells(0).FindControl("hidgridaccountId"), HiddenField).Value
-                OrgElementid = Convert.ToInt64(Convert.ToInt32(uxAccoutstatementGrid.DataKeys(rowIndex).Item("OrgElementId")))
+                ViewState("AccountId") = hidgridaccountId.Value
+                OrgElementid = Convert.ToInt32(uxAccoutstatementGrid.DataKeys(rowIndex).Item("OrgElementId"))
                 objClientGetAccountDetailsClient = New Global.MelleLio.WsHelpDesk.Proxy.ClientClient
                 objDetailstDataSet = objClientGetAccountDetailsClient.GetAccountDetails(OrgElementid, hidgridaccountId.Value)
                 objClientGetAccountDetailsClient.Close()

@@ -77,9 +77,7 @@ Namespace ASP
         End Function
 
         Public Sub __DataBinding__control6(ByVal sender As Object, ByVal e As EventArgs)
-            Dim container As IDataItemContainer
             Dim hidden As HiddenField = CType(sender, HiddenField)
-            container = CType(hidden.BindingContainer, IDataItemContainer)
             hidden.Value = Convert.ToString(Me.Eval("AccountId"), CultureInfo.CurrentCulture)
         End Sub
 
@@ -185,9 +183,7 @@ Namespace ASP
         End Function
 
         Public Sub __DataBinding__control18(ByVal sender As Object, ByVal e As EventArgs)
-            Dim container As IDataItemContainer
             Dim hidden As HiddenField = CType(sender, HiddenField)
-            container = CType(hidden.BindingContainer, IDataItemContainer)
             hidden.Value = Convert.ToString(Me.Eval("Balance"), CultureInfo.CurrentCulture)
         End Sub
 
@@ -284,8 +280,8 @@ Namespace ASP
         Private Function BuildFromDatePicker() As usercontrols_pelraviadatepicker_ascx
             Dim picker As New usercontrols_pelraviadatepicker_ascx()
             uxFromDate = picker
-            CType(picker, UserControl).InitializeAsUserControl(Me.Page)
-            CType(picker, Control).ID = "uxFromDate"
+            picker.InitializeAsUserControl(Me.Page)
+            picker.ID = "uxFromDate"
             Return picker
         End Function
 
@@ -293,8 +289,8 @@ Namespace ASP
         Private Function BuildToDatePicker() As usercontrols_pelraviadatepicker_ascx
             Dim picker As New usercontrols_pelraviadatepicker_ascx()
             uxToDate = picker
-            CType(picker, UserControl).InitializeAsUserControl(Me.Page)
-            CType(picker, Control).ID = "uxToDate"
+            picker.InitializeAsUserControl(Me.Page)
+            picker.ID = "uxToDate"
             Return picker
         End Function
 
