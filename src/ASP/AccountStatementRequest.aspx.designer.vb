@@ -72,11 +72,11 @@ Namespace ASP
             Dim hidden As New HiddenField()
             hidden.TemplateControl = Me
             hidden.ID = "hidgridaccountId"
-            AddHandler hidden.DataBinding, AddressOf __DataBinding__control6
+            AddHandler hidden.DataBinding, AddressOf AccountIdHiddenField_DataBinding
             Return hidden
         End Function
 
-        Public Sub __DataBinding__control6(ByVal sender As Object, ByVal e As EventArgs)
+        Public Sub AccountIdHiddenField_DataBinding(ByVal sender As Object, ByVal e As EventArgs)
             Dim hidden As HiddenField = CType(sender, HiddenField)
             hidden.Value = Convert.ToString(Me.Eval("AccountId"), CultureInfo.CurrentCulture)
         End Sub
@@ -178,11 +178,11 @@ Namespace ASP
             Dim hidden As New HiddenField()
             hidden.TemplateControl = Me
             hidden.ID = "hdBalance"
-            AddHandler hidden.DataBinding, AddressOf __DataBinding__control18
+            AddHandler hidden.DataBinding, AddressOf BalanceHiddenField_DataBinding
             Return hidden
         End Function
 
-        Public Sub __DataBinding__control18(ByVal sender As Object, ByVal e As EventArgs)
+        Public Sub BalanceHiddenField_DataBinding(ByVal sender As Object, ByVal e As EventArgs)
             Dim hidden As HiddenField = CType(sender, HiddenField)
             hidden.Value = Convert.ToString(Me.Eval("Balance"), CultureInfo.CurrentCulture)
         End Sub
